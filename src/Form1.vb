@@ -60,6 +60,10 @@ Public Class Form1
             Exit Sub
         End If
 
+        LoadVoices()
+    End Sub
+
+    Friend Sub LoadVoices()
         voice = New SpVoice
         ComboBox1.Items.Clear()
         Dim voiceToken As ISpeechObjectToken
