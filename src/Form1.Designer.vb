@@ -48,7 +48,6 @@ Partial Class Form1
         Me.ComboBox1.Location = New System.Drawing.Point(57, 12)
         Me.ComboBox1.Name = "ComboBox1"
         Me.ComboBox1.Size = New System.Drawing.Size(456, 21)
-        Me.ComboBox1.Sorted = True
         Me.ComboBox1.TabIndex = 1
         '
         'TextBox1
