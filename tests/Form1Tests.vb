@@ -62,7 +62,7 @@ Public Class Form1Tests
                                  Dim form As New Form1
                                  Dim seen As String = Nothing
                                  AddHandler form.Label1.TextChanged, Sub() seen = Thread.CurrentThread.CurrentUICulture.Name
-                                 StartsActivation(AddressOf form.Show)
+                                 form.Show()
                                  Return seen
                              End Function
         Try
