@@ -1,5 +1,3 @@
-Imports System.Threading
-
 Public Class Form1Tests
 
     Private Shared ReadOnly Wav As String = IO.Path.Combine(IO.Path.GetTempPath(), "speech.wav")
