@@ -54,6 +54,7 @@ Namespace My
         End Property
     End Class
 End Namespace
+
 Namespace My
     
     <Global.Microsoft.VisualBasic.HideModuleNameAttribute(),  _
