@@ -59,12 +59,12 @@ Namespace SpeechLib
 
         ''' <summary>
         ''' Speaks the text into the audio output, overwriting it, and returns when it is done; so no
-        ''' speech is ever in progress for SVSFPurgeBeforeSpeak to stop. An empty text says nothing.
+        ''' speech is ever in progress for SVSFPurgeBeforeSpeak to stop. The text is read literally, as
+        ''' Form1 asks with SVSFIsNotXML. An empty text says nothing.
         ''' </summary>
         Public Sub Speak(ByVal Text As String, ByVal Flags As SpeechVoiceSpeakFlags)
             If Text = "" Then Return
             Dim args As String = String.Format("-v ""{0}"" -w ""{1}"" --stdin", DirectCast(Voice, SpObjectToken).Id, DirectCast(AudioOutput, SpObjectToken).Id)
-            If (Flags And SpeechVoiceSpeakFlags.SVSFIsNotXML) = 0 Then args += " -m"
             Run(args, Text)
         End Sub
 
