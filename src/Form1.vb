@@ -13,7 +13,7 @@ Public Class Form1
     ''' Each installed voice token is paired with its display name; Key is the token, Value is the
     ''' text shown in the list.
     ''' </summary>
-    Private uList As New List(Of KeyValuePair(Of ISpeechObjectToken, String))
+    Private voiceList As New List(Of KeyValuePair(Of ISpeechObjectToken, String))
     Private Shared Function CompareKVP(ByVal x As KeyValuePair(Of ISpeechObjectToken, String), _
         ByVal y As KeyValuePair(Of ISpeechObjectToken, String)) As Integer
         ' Orders voices by display name only; the token plays no part in the order.
@@ -69,10 +69,10 @@ Public Class Form1
         Dim voiceToken As ISpeechObjectToken
         ' Empty filters list every installed voice.
         For Each voiceToken In voice.GetVoices("", "")
-            uList.Add(New KeyValuePair(Of ISpeechObjectToken, String)(voiceToken, voiceToken.GetAttribute("Name")))
+            voiceList.Add(New KeyValuePair(Of ISpeechObjectToken, String)(voiceToken, voiceToken.GetAttribute("Name")))
         Next
-        uList.Sort(AddressOf Form1.CompareKVP)
-        ComboBox1.DataSource = uList
+        voiceList.Sort(AddressOf Form1.CompareKVP)
+        ComboBox1.DataSource = voiceList
         ComboBox1.ValueMember = "Key"
         ComboBox1.DisplayMember = "Value"
     End Sub
